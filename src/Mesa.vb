@@ -646,7 +646,7 @@ Public Class Mesa
             .BackColor = Color
             ' Picks black text when the average of R, G and B is above 128, otherwise white.
             ' ResetLabel repeats this whenever the colour changes.
-            If (.BackColor.R + .BackColor.G + .BackColor.B) / 3 > 128 Then
+            If (CInt(.BackColor.R) + .BackColor.G + .BackColor.B) / 3 > 128 Then
                 .ForeColor = Drawing.Color.Black
             Else
                 .ForeColor = Drawing.Color.White
@@ -912,7 +912,7 @@ Public Class Mesa
 
         lbInfo.BackColor = CurrentColor
         'To set Forecolor visible
-        If (lbInfo.BackColor.R + lbInfo.BackColor.G + lbInfo.BackColor.B) / 3 > 128 Then
+        If (CInt(lbInfo.BackColor.R) + lbInfo.BackColor.G + lbInfo.BackColor.B) / 3 > 128 Then
             lbInfo.ForeColor = Drawing.Color.Black
         Else
             lbInfo.ForeColor = Drawing.Color.White
