@@ -25,17 +25,14 @@ Module Programa
         Dim cabecera As New CabeceraTPV With {.Dock = DockStyle.Top}
         form.Controls.Add(cabecera)
         form.Controls.Add(New Barra With {.Dock = DockStyle.Top})
-        AddHandler form.Shown,
-            Sub()
-                cabecera.NombreTPV = "TPV 1"
-                cabecera.NombreRestaurante = "Casa Pepe"
-                cabecera.NombreEmpresa = "Pepe SL"
-                cabecera.Sesion = "Sesión de hoy"
-                cabecera.EsMenuTPV = True
-                cabecera.CambioAutomatico = True
-                cabecera.Usuarios.DataSource = Tabla("ID,Nombre", {1, "Ana"}, {2, "Luis"}, {3, "Marta"})
-                cabecera.CambioAutomatico = False
-            End Sub
+        cabecera.NombreTPV = "TPV 1"
+        cabecera.NombreRestaurante = "Casa Pepe"
+        cabecera.NombreEmpresa = "Pepe SL"
+        cabecera.Sesion = "Sesión de hoy"
+        cabecera.EsMenuTPV = True
+        cabecera.CambioAutomatico = True
+        cabecera.Usuarios.DataSource = Tabla("ID,Nombre", {1, "Ana"}, {2, "Luis"}, {3, "Marta"})
+        cabecera.CambioAutomatico = False
         AddHandler cabecera.ToTPV, Sub(f) Evento("ToTPV")
         AddHandler cabecera.ToGeneral, Sub(f) Evento("ToGeneral")
         AddHandler cabecera.CambioDeUsuario, Sub(f, usuario) Evento("CambioDeUsuario " & CType(usuario, DataRowView)("Nombre"))
