@@ -138,14 +138,14 @@ Public Class CabeceraTPV
     Private Sub btMenuTPV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btMenuTPV.Click
         ' No event when the TPV menu is already highlighted, so repeated clicks do nothing.
         If Not Me.EsMenuTPV Then
-            RaiseEvent ToTPV(Me.Parent)
+            RaiseEvent ToTPV(Me.FindForm)
         End If
     End Sub
 
     Private Sub btMenuGeneral_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btMenuGeneral.Click
         ' No event when the general menu is already highlighted.
         If Not Me.EsMenuGeneral Then
-            RaiseEvent ToGeneral(Me.Parent)
+            RaiseEvent ToGeneral(Me.FindForm)
         End If
     End Sub
 
@@ -156,7 +156,7 @@ Public Class CabeceraTPV
         If Not _cambioAutomatico Then
             ' An empty selection, as after the list is cleared, raises no event.
             If Not cboCamarero.SelectedItem Is Nothing Then
-                RaiseEvent CambioDeUsuario(Me.Parent, cboCamarero.SelectedItem)
+                RaiseEvent CambioDeUsuario(Me.FindForm, cboCamarero.SelectedItem)
             End If
         End If
 

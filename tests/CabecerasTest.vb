@@ -18,7 +18,9 @@ Public Class CabecerasTest
     <Fact>
     Public Sub CabeceraTPVShowsNamesAndReportsPicksAndMenus()
         Dim cabecera As New CabeceraTPV
-        Using form = Host(cabecera)
+        Dim panel As New Panel With {.Size = New Size(1100, 200)}
+        panel.Controls.Add(cabecera)
+        Using form = Host(panel)
             cabecera.NombreTPV = "Barra"
             cabecera.NombreRestaurante = "Casa Pepe"
             cabecera.NombreEmpresa = "Pepe SL"
@@ -29,7 +31,7 @@ Public Class CabecerasTest
             Assert.Equal("Sesión 3", Find(Of EtiquetaConFondoBlanco)(cabecera, "lbSesion").Text)
 
             Dim cambios As New List(Of Object)
-            AddHandler cabecera.CambioDeUsuario, Sub(f, usuario) cambios.Add(usuario)
+            AddHandler cabecera.CambioDeUsuario, Sub(f, usuario) cambios.Add(If(f Is form, usuario, f))
             Dim camareros As New DataTable
             camareros.Columns.Add("ID", GetType(Integer))
             camareros.Columns.Add("Nombre", GetType(String))
@@ -46,8 +48,8 @@ Public Class CabecerasTest
             Assert.Equal("Ana", CType(Assert.Single(cambios), DataRowView)("Nombre"))
 
             Dim destinos As New List(Of String)
-            AddHandler cabecera.ToTPV, Sub(f) destinos.Add("TPV")
-            AddHandler cabecera.ToGeneral, Sub(f) destinos.Add("General")
+            AddHandler cabecera.ToTPV, Sub(f) destinos.Add(If(f Is form, "TPV", "otro"))
+            AddHandler cabecera.ToGeneral, Sub(f) destinos.Add(If(f Is form, "General", "otro"))
             cabecera.EsMenuTPV = True
             Assert.False(cabecera.EsMenuGeneral)
             Find(Of BotonAzul)(cabecera, "btMenuTPV").PerformClick()
