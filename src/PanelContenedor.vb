@@ -335,12 +335,12 @@ Public Class PanelContenedor
                 ' Diseño: devolvemos el número
                 Dim nuevoNumero As Integer = 1
                 ' The table number is one above the highest table number. The ID is one above the
-                ' count of all elements, walls and stools included. Example: tables 1, 2 and 7 and
-                ' one wall give number 8 and ID 5.
+                ' highest ID of all elements, walls and stools included. Example: tables 1, 2 and 7
+                ' and one wall, with IDs 1 to 4, give number 8 and ID 5.
                 Dim maximoNumero As Integer = 0
                 For Each c As Control In Me.Controls
                     If (TypeOf (c) Is Mesa) Then
-                        nuevoNumero = nuevoNumero + 1
+                        nuevoNumero = Math.Max(nuevoNumero, CType(c, Mesa).ID + 1)
                     End If
                     If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo = Mesa.TipoElemento.Mesa) Then
                         If (CType(c, Mesa).Numero > maximoNumero) Then
@@ -363,7 +363,7 @@ Public Class PanelContenedor
                 Dim nuevoNumero As Integer = 1
                 For Each c As Control In Me.Controls
                     If (TypeOf (c) Is Mesa) Then
-                        nuevoNumero = nuevoNumero + 1
+                        nuevoNumero = Math.Max(nuevoNumero, CType(c, Mesa).ID + 1)
                     End If
                 Next
                 ' Walls carry number and seats 0 and are always editable with statuses enabled,
@@ -379,7 +379,7 @@ Public Class PanelContenedor
                 Dim nuevoID As Integer = 1
                 For Each c As Control In Me.Controls
                     If (TypeOf (c) Is Mesa) Then
-                        nuevoID = nuevoID + 1
+                        nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
                     End If
                     ' Stool numbers count every non-wall element, tables included, plus one.
                     If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo <> Mesa.TipoElemento.Muro) Then
@@ -403,7 +403,7 @@ Public Class PanelContenedor
         Dim nuevoNumero As Integer = 1
         For Each c As Control In Me.Controls
             If (TypeOf (c) Is Mesa) Then
-                nuevoNumero = nuevoNumero + 1
+                nuevoNumero = Math.Max(nuevoNumero, CType(c, Mesa).ID + 1)
             End If
         Next
         Muro = New Mesa(0, 0, Color.DarkGray, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, 0, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(30 * Me.Height / 100), nuevoNumero, Me.Width, Me.Height, False, True)
@@ -423,7 +423,7 @@ Public Class PanelContenedor
         Dim nuevoID As Integer = 1
         For Each c As Control In Me.Controls
             If (TypeOf (c) Is Mesa) Then
-                nuevoID = nuevoID + 1
+                nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
             End If
             If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo <> Mesa.TipoElemento.Muro) Then
                 nuevoNumero = nuevoNumero + 1
@@ -447,7 +447,7 @@ Public Class PanelContenedor
         Dim nuevoControl As Integer = 1
         For Each c As Control In Me.Controls
             If (TypeOf (c) Is Mesa) Then
-                nuevoControl = nuevoControl + 1
+                nuevoControl = Math.Max(nuevoControl, CType(c, Mesa).ID + 1)
             End If
             If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo <> Mesa.TipoElemento.Muro) Then
                 nuevoNumero = nuevoNumero + 1

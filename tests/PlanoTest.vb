@@ -99,6 +99,13 @@ Public Class PlanoTest
             Assert.Equal(mesa1.Bottom + 5, copia.Top)
             Assert.Equal(4, copia.Comensales)
             Assert.Equal(8, contenedor.Comensales)
+
+            ' After a deletion a new element still gets an ID no other element has.
+            Dim muro = contenedor.Controls.OfType(Of Mesa).First(Function(m) m.Tipo = Mesa.TipoElemento.Muro)
+            Answering(Sub() Menu(muro, "Eliminar").PerformClick(), AddressOf Yes)
+            contenedor.AddMesa(2)
+            Dim ids = contenedor.Controls.OfType(Of Mesa).Select(Function(m) m.ID).ToArray()
+            Assert.Equal(ids.Distinct(), ids)
         End Using
     End Sub
 
