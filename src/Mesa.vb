@@ -50,6 +50,10 @@ Public Class Mesa
     Private Shared Function CreateRoundRectRgn(ByVal iLeft As Integer, ByVal iTop As Integer, ByVal iRight As Integer, ByVal iBottom As Integer, ByVal iWidth As Integer, ByVal iHeight As Integer) As IntPtr
     End Function
 
+    <DllImport("Gdi32.dll", EntryPoint:="DeleteObject")>
+    Private Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
+    End Function
+
 #End Region
 
 #Region "Properties"
@@ -158,9 +162,9 @@ Public Class Mesa
             If value = FormaElemento.Cuadrada Then
                 ' Corner ellipse 0 gives a plain rectangle. Using the full width and height as the
                 ' ellipse gives an oval.
-                lbInfo.Region = Region.FromHrgn(CreateRoundRectRgn(0, 0, lbInfo.Width, lbInfo.Height, 0, 0))
+                SetLabelRegion(0, 0)
             Else
-                lbInfo.Region = Region.FromHrgn(CreateRoundRectRgn(0, 0, lbInfo.Width, lbInfo.Height, lbInfo.Width, lbInfo.Height))
+                SetLabelRegion(lbInfo.Width, lbInfo.Height)
             End If
         End Set
     End Property
@@ -569,9 +573,9 @@ Public Class Mesa
             .Height = Me.Height - 12
             .Width = Me.Width - 12
             If CurrentShape = FormaElemento.Redonda Then
-                .Region = Region.FromHrgn(CreateRoundRectRgn(0, 0, .Width, .Height, .Width, .Height))
+                SetLabelRegion(.Width, .Height)
             Else
-                .Region = Region.FromHrgn(CreateRoundRectRgn(0, 0, .Width, .Height, 0, 0))
+                SetLabelRegion(0, 0)
             End If
 
             .Font = New Font("Sans Serif", 8, FontStyle.Regular)
@@ -658,7 +662,7 @@ Public Class Mesa
             ' Only the round shape is clipped here. The Forma assignment at the end of the
             ' constructor sets the final region for both shapes.
             If CurrentShape = FormaElemento.Redonda Then
-                .Region = Region.FromHrgn(CreateRoundRectRgn(0, 0, .Width, .Height, .Width, .Height))
+                SetLabelRegion(.Width, .Height)
             End If
             .TextAlign = ContentAlignment.MiddleCenter
 
@@ -676,6 +680,19 @@ Public Class Mesa
 
 
         Me.Controls.Add(lbInfo)
+    End Sub
+
+    ''' <summary>
+    ''' Gives lbInfo a rectangle of its own size with corners rounded by an ellipse of the given
+    ''' size. The Gdi32 handle is deleted once the Region has copied it, and the region replaced
+    ''' is disposed.
+    ''' </summary>
+    Private Sub SetLabelRegion(ByVal EllipseWidth As Integer, ByVal EllipseHeight As Integer)
+        Dim hRgn As IntPtr = CreateRoundRectRgn(0, 0, lbInfo.Width, lbInfo.Height, EllipseWidth, EllipseHeight)
+        Dim previous As Region = lbInfo.Region
+        lbInfo.Region = Region.FromHrgn(hRgn)
+        DeleteObject(hRgn)
+        If previous IsNot Nothing Then previous.Dispose()
     End Sub
 
     ''' <summary>
@@ -1011,13 +1028,13 @@ Public Class Mesa
             End If
         ElseIf option_selected = "4" Then 'Setting shape to SQUARE
             With lbInfo
-                .Region = Region.FromHrgn(CreateRoundRectRgn(0, 0, .Width, .Height, 0, 0))
+                SetLabelRegion(0, 0)
                 CurrentShape = FormaElemento.Cuadrada
             End With
 
         ElseIf option_selected = "5" Then 'Setting shape to CIRCLE
             With lbInfo
-                .Region = Region.FromHrgn(CreateRoundRectRgn(0, 0, .Width, .Height, .Width, .Height))
+                SetLabelRegion(.Width, .Height)
                 CurrentShape = FormaElemento.Redonda
             End With
 

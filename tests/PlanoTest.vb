@@ -121,10 +121,13 @@ Public Class PlanoTest
             Raise(etiqueta, "OnMouseMove", Mouse(2010, 60))
             Raise(etiqueta, "OnMouseUp", Mouse(2010, 60))
             Assert.Equal(New Point(1000 - 180 - 3, 51), mesa1.Location)
+            Dim forma = etiqueta.Region
             Raise(mesa1, "OnMouseDown", Mouse(90, 178))
             Raise(mesa1, "OnMouseMove", Mouse(90, 100))
             Raise(mesa1, "OnMouseUp", Mouse(90, 100))
             Assert.Equal(100, mesa1.Height)
+            ' The resize gave the label a new shape and released the old one.
+            Assert.Throws(Of ArgumentException)(Function() forma.Clone())
             contenedor.Width = 500
             Assert.Equal(New Rectangle(408, 51, 90, 100), mesa1.Bounds)
         End Using

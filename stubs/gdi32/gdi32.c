@@ -1,6 +1,6 @@
-/* Stand-in for Windows' Gdi32.dll, which these machines lack: only CreateRoundRectRgn, the one
- * function Mesa imports. It builds the real region with libgdiplus's flat API and returns the
- * libgdiplus region pointer, which Mono's Region.FromHrgn takes as the HRGN.
+/* Stand-in for Windows' Gdi32.dll, which these machines lack: only CreateRoundRectRgn and
+ * DeleteObject, the functions Mesa imports. It builds the real region with libgdiplus's flat API
+ * and returns the libgdiplus region pointer, which Mono's Region.FromHrgn copies as the HRGN.
  * Built as libGdi32.so beside MisControles.dll, where Mono finds it for DllImport "Gdi32.dll". */
 
 typedef struct GpPath GpPath;
@@ -12,6 +12,7 @@ int GdipAddPathArcI(GpPath *path, int x, int y, int width, int height, float sta
 int GdipClosePathFigure(GpPath *path);
 int GdipCreateRegionPath(GpPath *path, GpRegion **region);
 int GdipDeletePath(GpPath *path);
+int GdipDeleteRegion(GpRegion *region);
 
 /* A rectangle with corners rounded by an ellipse of ellipseWidth x ellipseHeight: 0 gives a plain
  * rectangle, the full width and height an ellipse. */
@@ -37,4 +38,11 @@ GpRegion *CreateRoundRectRgn(int left, int top, int right, int bottom, int ellip
     GdipCreateRegionPath(path, &region);
     GdipDeletePath(path);
     return region;
+}
+
+/* The only objects this stand-in hands out are regions, so deleting an object frees its region.
+ * Nonzero, as in Gdi32, tells that it was deleted. */
+int DeleteObject(GpRegion *object)
+{
+    return GdipDeleteRegion(object) == 0;
 }
