@@ -154,7 +154,11 @@ Public Class PanelContenedor
     End Sub
 
     Public Sub LoadPlano(ByVal plano As DataTable, ByVal _statusesEnabled As Boolean, ByVal _readOnly As Boolean, Optional ByVal showColors As Boolean = False)
-        ' Removes every element, dot and prompt label; the plan is rebuilt entirely from the rows.
+        ' Removes and disposes every element, dot and prompt label; the plan is rebuilt entirely
+        ' from the rows.
+        For c As Integer = Me.Controls.Count - 1 To 0 Step -1
+            Me.Controls(c).Dispose()
+        Next
         Me.Controls.Clear()
         Dim sum_comensales As Integer = 0
         Dim RelAlto As Double = 0

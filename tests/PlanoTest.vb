@@ -77,6 +77,7 @@ Public Class PlanoTest
         Assert.Equal({False, False, False, False, False, True}, {servida.Blanco, servida.Celeste, servida.Naranja, servida.Azul, servida.Roja, servida.Verde})
 
         contenedor.LoadPlano(tabla, True, False)
+        Assert.True(mesa1.IsDisposed AndAlso pendiente.IsDisposed)
         Assert.Equal(Color.FromArgb(0, 115, 44), MesaNumero(contenedor, 1).Color)
         Assert.Empty(contenedor.Controls.OfType(Of Bolitas.Bolitas))
     End Sub
