@@ -97,8 +97,9 @@ Public Class GrupoMenu
         For Each i As Integer In iArticulo.Keys
             articulo = New Articulo(i, iArticulo(i))
             Dim node As New TreeNode(iArticulo(i), 0, 0)
+            node.Name = "Articulo" & i
             node.Tag = articulo
-            If Not trvArticulos.Nodes.Contains(node) Then
+            If Not trvArticulos.Nodes.ContainsKey(node.Name) Then
                 trvArticulos.Nodes.Add(node)
             End If
         Next
@@ -110,8 +111,9 @@ Public Class GrupoMenu
             ' Families reuse Articulo because only the id and the name are needed.
             articulo = New Articulo(i, iCategoria(i))
             Dim node As New TreeNode(iCategoria(i), 1, 1)
+            node.Name = "Categoria" & i
             node.Tag = articulo
-            If Not trvArticulos.Nodes.Contains(node) Then
+            If Not trvArticulos.Nodes.ContainsKey(node.Name) Then
                 trvArticulos.Nodes.Add(node)
             End If
         Next
