@@ -73,8 +73,11 @@ Public Class CabeceraTPV
             Return cboCamarero
         End Get
         Set(ByVal value As Combo)
-            ' Assigning the WithEvents field moves the SelectedIndexChanged handler to the new
-            ' combo.
+            ' The new combo takes the old one's place on the header, and assigning the WithEvents
+            ' field moves the SelectedIndexChanged handler to it.
+            value.Bounds = cboCamarero.Bounds
+            pnlHeader.Controls.Remove(cboCamarero)
+            pnlHeader.Controls.Add(value)
             cboCamarero = value
         End Set
     End Property
