@@ -102,6 +102,7 @@ Public Class Mesa
     Private _padre_width_inicial As Integer = 0
     Private _ancho_padre_original As Integer = 0
     Private _alto_padre_original As Integer = 0
+    Private _padre As Control = Nothing
     'Propiedades
     Private _readOnly As Boolean = False
     Private _statusesEnabled As Boolean = True
@@ -327,6 +328,8 @@ Public Class Mesa
     ''' Ajusta la posición y el tamaño del elemento al asignarle un contenedor
     ''' </summary>
     Private Sub Mesa_ParentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ParentChanged
+        If _padre IsNot Nothing Then RemoveHandler _padre.Resize, AddressOf PadreResize
+        _padre = Me.Parent
         ' The control is clamped into the new parent: at least 1 px from the top-left, and 3 px
         ' short of the right and bottom edges. These are the same margins the drag and resize code
         ' keep.
@@ -338,8 +341,8 @@ Public Class Mesa
             If Me.Left + Me.Width + 3 > Me.Parent.Width Then Me.Width = Me.Parent.Width - Me.Left - 3
             If Me.Top + Me.Height + 3 > Me.Parent.Height Then Me.Height = Me.Parent.Height - Me.Top - 3
             CalculatePercents()
-            ' The subscription is added on every parent change, so proportional resizing follows
-            ' whichever parent the control is in.
+            ' The subscription moves from the previous parent to this one, so proportional resizing
+            ' follows whichever parent the control is in.
             AddHandler Me.Parent.Resize, AddressOf PadreResize
         End If
     End Sub
