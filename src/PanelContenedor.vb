@@ -103,6 +103,7 @@ Public Class PanelContenedor
             If (Me.Controls.Contains(lbSeleccionaMesa)) Then
                 Me.Controls.Remove(lbSeleccionaMesa)
             End If
+            lbSeleccionaMesa.Dispose()
             lbSeleccionaMesa = Nothing
         End If
         lbSeleccionaMesa = New EtiquetaConFondoBlanco
@@ -257,6 +258,7 @@ Public Class PanelContenedor
                         End If
                     End If
                     If (Not IsDBNull(plano.Rows(i)("Entrantes"))) Then
+                        algunaBolita = True
                         If (CInt(plano.Rows(i)("Entrantes")) = Mesa.EstadoMesa.Disponible) Then
                             Me.Mesa.Bolitas.Celeste = True
                             todasVerdes = False
@@ -265,6 +267,7 @@ Public Class PanelContenedor
                         End If
                     End If
                     If (Not IsDBNull(plano.Rows(i)("Primeros"))) Then
+                        algunaBolita = True
                         If (CInt(plano.Rows(i)("Primeros")) = Mesa.EstadoMesa.Disponible) Then
                             Me.Mesa.Bolitas.Naranja = True
                             todasVerdes = False
@@ -273,6 +276,7 @@ Public Class PanelContenedor
                         End If
                     End If
                     If (Not IsDBNull(plano.Rows(i)("Segundos"))) Then
+                        algunaBolita = True
                         If (CInt(plano.Rows(i)("Segundos")) = Mesa.EstadoMesa.Disponible) Then
                             Me.Mesa.Bolitas.Azul = True
                             todasVerdes = False
@@ -281,6 +285,7 @@ Public Class PanelContenedor
                         End If
                     End If
                     If (Not IsDBNull(plano.Rows(i)("Postres"))) Then
+                        algunaBolita = True
                         If (CInt(plano.Rows(i)("Postres")) = Mesa.EstadoMesa.Disponible) Then
                             Me.Mesa.Bolitas.Roja = True
                             todasVerdes = False
@@ -326,9 +331,9 @@ Public Class PanelContenedor
         Else
             Comensales = NuevosComensales
         End If
-        ' Compares the seats already placed plus the original's seats with _aforo. When that is
+        ' Compares the seats already placed plus the copy's seats with _aforo. When that is
         ' exceeded nothing is added and AforoModificado is not raised.
-        If (Me.Comensales + Elemento.Comensales > _aforo) Then
+        If (Me.Comensales + Comensales > _aforo) Then
             MessageBox.Show("No se puede superar el aforo máximo de la sala al diseñar el plano", "Aforo máximo superado", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -491,11 +496,12 @@ Public Class PanelContenedor
     End Function
 
     ''' <summary>
-    ''' Only hides the prompt; ShowLabel builds a new one next time.
+    ''' Hides and disposes the prompt; ShowLabel builds a new one next time.
     ''' </summary>
     Private Sub HideLabel()
         If (lbSeleccionaMesa IsNot Nothing) Then
             lbSeleccionaMesa.Visible = False
+            lbSeleccionaMesa.Dispose()
             lbSeleccionaMesa = Nothing
         End If
     End Sub
@@ -667,9 +673,8 @@ Public Class PanelContenedor
                 mesa_origen.Estado = Mesa.EstadoMesa.Disponible
                 Dim c As New Colores
                 mesa_origen.Color = c.MesaDisponible
-                ' estado is read after the origin was reset above, so it always carries the
-                ' Disponible value; the destination's new state is not part of the event.
-                RaiseEvent MesaTraspasada(mesa_origen.GUID, mesa_destino.GUID, mesa_origen.Estado)
+                ' estado is the state the destination took over from the origin.
+                RaiseEvent MesaTraspasada(mesa_origen.GUID, mesa_destino.GUID, mesa_destino.Estado)
             Else
                 MessageBox.Show("La mesa de destino debe estar disponible", "Error de mesa", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
