@@ -649,6 +649,7 @@ Public Class PanelContenedor
             mesa2.Left = CInt(mesa2.Left - mesa1.Width / 4)
             mesa2.Top = CInt(mesa2.Top - mesa1.Height / 4)
             Me.Controls.Remove(mesa1)
+            mesa1.Dispose()
         Else
             If (mesa2.Estado = Mesa.EstadoMesa.Disponible) Then
                 mesa1.Comensales = mesa1.Comensales + mesa2.Comensales
@@ -657,6 +658,7 @@ Public Class PanelContenedor
                 mesa1.Left = CInt(mesa1.Left - mesa2.Width / 4)
                 mesa1.Top = CInt(mesa1.Top - mesa2.Height / 4)
                 Me.Controls.Remove(mesa2)
+                mesa2.Dispose()
             Else
                 MessageBox.Show("Al menos una de las dos mesas debe estar disponible", "Las mesas no están disponibles", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
