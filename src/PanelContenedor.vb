@@ -341,15 +341,13 @@ Public Class PanelContenedor
             Case Mesa.TipoElemento.Mesa
                 ' Devolvemos el ID
                 Dim nuevoID As Integer = 1
-                ' Diseño: devolvemos el número
-                Dim nuevoNumero As Integer = 1
                 ' The table number is one above the highest table number. The ID is one above the
                 ' highest ID of all elements, walls and stools included. Example: tables 1, 2 and 7
                 ' and one wall, with IDs 1 to 4, give number 8 and ID 5.
                 Dim maximoNumero As Integer = 0
                 For Each c As Control In Me.Controls
                     If (TypeOf (c) Is Mesa) Then
-                        nuevoNumero = Math.Max(nuevoNumero, CType(c, Mesa).ID + 1)
+                        nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
                     End If
                     If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo = Mesa.TipoElemento.Mesa) Then
                         If (CType(c, Mesa).Numero > maximoNumero) Then
@@ -361,7 +359,7 @@ Public Class PanelContenedor
                 Dim theColors As Colores = New Colores
                 ' The copy starts with no GUID, state 0 and the available colour, and uses the
                 ' current panel size as its reference size.
-                Me.Mesa = New Mesa(maximoNumero, Comensales, theColors.MesaDisponible, Elemento.Forma, Mesa.TipoElemento.Mesa, String.Empty, 0, Me.BackColor, myLeft, myTop, Elemento.Ancho, Elemento.Alto, nuevoNumero, Me.Width, Me.Height, Elemento.IsReadOnly, Elemento.AreStatusesEnabled)
+                Me.Mesa = New Mesa(maximoNumero, Comensales, theColors.MesaDisponible, Elemento.Forma, Mesa.TipoElemento.Mesa, String.Empty, 0, Me.BackColor, myLeft, myTop, Elemento.Ancho, Elemento.Alto, nuevoID, Me.Width, Me.Height, Elemento.IsReadOnly, Elemento.AreStatusesEnabled)
                 AddHandler Me.Mesa.MesaBorrada, AddressOf MesaBorrada
                 AddHandler Me.Mesa.EstadoModificado, AddressOf EstadoModificado
                 AddHandler Me.Mesa.DuplicarMesa, AddressOf DuplicarMesa
@@ -369,15 +367,15 @@ Public Class PanelContenedor
                 Me.Controls.Add(Me.Mesa)
                 Me.Mesa.BringToFront()
             Case Mesa.TipoElemento.Muro
-                Dim nuevoNumero As Integer = 1
+                Dim nuevoID As Integer = 1
                 For Each c As Control In Me.Controls
                     If (TypeOf (c) Is Mesa) Then
-                        nuevoNumero = Math.Max(nuevoNumero, CType(c, Mesa).ID + 1)
+                        nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
                     End If
                 Next
                 ' Walls carry number and seats 0 and are always editable with statuses enabled,
                 ' whatever the original's flags.
-                Muro = New Mesa(0, 0, Elemento.Color, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, Elemento.Estado, Me.BackColor, myLeft, myTop, Elemento.Ancho, Elemento.Alto, nuevoNumero, Me.Width, Me.Height, False, True)
+                Muro = New Mesa(0, 0, Elemento.Color, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, Elemento.Estado, Me.BackColor, myLeft, myTop, Elemento.Ancho, Elemento.Alto, nuevoID, Me.Width, Me.Height, False, True)
                 AddHandler Muro.MesaBorrada, AddressOf MesaBorrada
                 AddHandler Muro.EstadoModificado, AddressOf EstadoModificado
                 AddHandler Muro.DuplicarMesa, AddressOf DuplicarMesa
@@ -409,13 +407,13 @@ Public Class PanelContenedor
     ''' top-left, 3% of the width by 30% of the height: 17x110 on a 573x365 panel.
     ''' </summary>
     Public Sub AddMuro()
-        Dim nuevoNumero As Integer = 1
+        Dim nuevoID As Integer = 1
         For Each c As Control In Me.Controls
             If (TypeOf (c) Is Mesa) Then
-                nuevoNumero = Math.Max(nuevoNumero, CType(c, Mesa).ID + 1)
+                nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
             End If
         Next
-        Muro = New Mesa(0, 0, Color.DarkGray, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, 0, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(30 * Me.Height / 100), nuevoNumero, Me.Width, Me.Height, False, True)
+        Muro = New Mesa(0, 0, Color.DarkGray, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, 0, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(30 * Me.Height / 100), nuevoID, Me.Width, Me.Height, False, True)
         AddHandler Muro.MesaBorrada, AddressOf MesaBorrada
         AddHandler Muro.EstadoModificado, AddressOf EstadoModificado
         AddHandler Muro.DuplicarMesa, AddressOf DuplicarMesa
@@ -451,20 +449,19 @@ Public Class PanelContenedor
         RaiseEvent AforoModificado()
     End Sub
     Public Sub AddTaburete()
-        Dim nuevoID As Integer = 1
         Dim nuevoNumero As Integer = 1
-        Dim nuevoControl As Integer = 1
+        Dim nuevoID As Integer = 1
         For Each c As Control In Me.Controls
             If (TypeOf (c) Is Mesa) Then
-                nuevoControl = Math.Max(nuevoControl, CType(c, Mesa).ID + 1)
+                nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
             End If
             If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo <> Mesa.TipoElemento.Muro) Then
                 nuevoNumero = nuevoNumero + 1
             End If
         Next
-        ' The seats argument is nuevoID, which is never changed from 1, so every new stool adds
-        ' one diner. Its size is 3% of the width both ways.
-        Taburete = New Mesa(nuevoNumero, nuevoID, Color.SaddleBrown, Mesa.FormaElemento.Redonda, Mesa.TipoElemento.Taburete, String.Empty, 0, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(3 * Me.Width / 100), nuevoControl, Me.Width, Me.Height, False, False)
+        ' The stool is given one diner, which the Mesa constructor sets back to 0 for stools. Its
+        ' size is 3% of the width both ways.
+        Taburete = New Mesa(nuevoNumero, 1, Color.SaddleBrown, Mesa.FormaElemento.Redonda, Mesa.TipoElemento.Taburete, String.Empty, 0, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(3 * Me.Width / 100), nuevoID, Me.Width, Me.Height, False, False)
         AddHandler Taburete.MesaBorrada, AddressOf MesaBorrada
         AddHandler Taburete.EstadoModificado, AddressOf EstadoModificado
         AddHandler Taburete.DuplicarMesa, AddressOf DuplicarMesa
