@@ -161,14 +161,13 @@ Public Class PanelContenedor
             Me.Controls(c).Dispose()
         Next
         Me.Controls.Clear()
-        Dim sum_comensales As Integer = 0
         Dim RelAlto As Double = 0
         Dim RelAncho As Double = 0
         Dim RelArriba As Double = 0
         Dim RelIzquierda As Double = 0
         Dim Alto, Ancho, Izquierda, Arriba As Integer
-        Dim tipo As Object
-        Dim _id As Integer
+        Dim tipo As Mesa.TipoElemento
+        Dim id As Integer
         ' Each row stores its rectangle in the pixels of the panel it was designed on (pnlAncho,
         ' pnlAlto). It is turned into a percentage and then into pixels of this panel. Example:
         ' ancho 100 on a pnlAncho of 500 is 20%, which is 115 px on a 573 px wide panel (114.6
@@ -184,19 +183,19 @@ Public Class PanelContenedor
             Alto = CInt(RelAlto * Me.Height / 100)
             Ancho = CInt(RelAncho * Me.Width / 100)
             tipo = Mesa.TipoElemento.Mesa
-            _id = CInt(plano.Rows(i)("ID").ToString)
+            id = CInt(plano.Rows(i)("ID").ToString)
             ' forma -1 is a wall and 3 is a stool; any other value is a table. For tables, forma 0
             ' or 1 gives a square and anything higher a round shape.
             If CInt(plano.Rows(i)("forma").ToString) = -1 Then
                 tipo = Mesa.TipoElemento.Muro
-                Muro = New Mesa(CInt(plano.Rows(i)("numero").ToString), CInt(plano.Rows(i)("comensales").ToString), Color.FromArgb(CInt(plano.Rows(i)("Color").ToString)), IIf(CInt(plano.Rows(i)("forma").ToString) <= 1, Mesa.FormaElemento.Cuadrada, Mesa.FormaElemento.Redonda), tipo, plano.Rows(i)("GUID").ToString, CInt(plano.Rows(i)("Estado")), Color.FromArgb(CInt(plano.Rows(i)("colorFondo").ToString)), Izquierda, Arriba, Ancho, Alto, _id, CInt(plano.Rows(i)("pnlAncho").ToString), CInt(plano.Rows(i)("pnlAlto").ToString), _readOnly, _statusesEnabled)
+                Muro = New Mesa(CInt(plano.Rows(i)("numero").ToString), CInt(plano.Rows(i)("comensales").ToString), Color.FromArgb(CInt(plano.Rows(i)("Color").ToString)), IIf(CInt(plano.Rows(i)("forma").ToString) <= 1, Mesa.FormaElemento.Cuadrada, Mesa.FormaElemento.Redonda), tipo, plano.Rows(i)("GUID").ToString, CInt(plano.Rows(i)("Estado")), Color.FromArgb(CInt(plano.Rows(i)("colorFondo").ToString)), Izquierda, Arriba, Ancho, Alto, id, CInt(plano.Rows(i)("pnlAncho").ToString), CInt(plano.Rows(i)("pnlAlto").ToString), _readOnly, _statusesEnabled)
                 AddHandler Muro.MesaBorrada, AddressOf MesaBorrada
                 AddHandler Muro.EstadoModificado, AddressOf EstadoModificado
                 AddHandler Muro.DuplicarMesa, AddressOf DuplicarMesa
                 Me.Controls.Add(Muro)
             ElseIf CInt(plano.Rows(i)("forma").ToString) = 3 Then ' Taburete
                 tipo = Mesa.TipoElemento.Taburete
-                Taburete = New Mesa(CInt(plano.Rows(i)("numero").ToString), CInt(plano.Rows(i)("comensales").ToString), Color.FromArgb(CInt(plano.Rows(i)("Color").ToString)), IIf(CInt(plano.Rows(i)("forma").ToString) <= 1, Mesa.FormaElemento.Cuadrada, Mesa.FormaElemento.Redonda), tipo, plano.Rows(i)("GUID").ToString, CInt(plano.Rows(i)("Estado")), Color.FromArgb(CInt(plano.Rows(i)("colorFondo").ToString)), Izquierda, Arriba, Ancho, Alto, _id, CInt(plano.Rows(i)("pnlAncho").ToString), CInt(plano.Rows(i)("pnlAlto").ToString), _readOnly, _statusesEnabled)
+                Taburete = New Mesa(CInt(plano.Rows(i)("numero").ToString), CInt(plano.Rows(i)("comensales").ToString), Color.FromArgb(CInt(plano.Rows(i)("Color").ToString)), IIf(CInt(plano.Rows(i)("forma").ToString) <= 1, Mesa.FormaElemento.Cuadrada, Mesa.FormaElemento.Redonda), tipo, plano.Rows(i)("GUID").ToString, CInt(plano.Rows(i)("Estado")), Color.FromArgb(CInt(plano.Rows(i)("colorFondo").ToString)), Izquierda, Arriba, Ancho, Alto, id, CInt(plano.Rows(i)("pnlAncho").ToString), CInt(plano.Rows(i)("pnlAlto").ToString), _readOnly, _statusesEnabled)
                 AddHandler Taburete.MesaBorrada, AddressOf MesaBorrada
                 AddHandler Taburete.EstadoModificado, AddressOf EstadoModificado
                 AddHandler Taburete.DuplicarMesa, AddressOf DuplicarMesa
@@ -211,15 +210,15 @@ Public Class PanelContenedor
                 ' and stools always use the stored Color.
                 If (showColors = True) Then
                     Select Case CInt(plano.Rows(i)("Estado"))
-                        Case 999
+                        Case Mesa.EstadoMesa.Reservada
                             colorMesa = theColors.MesaReservada
-                        Case 0
+                        Case Mesa.EstadoMesa.Disponible
                             colorMesa = theColors.MesaDisponible
-                        Case 1
+                        Case Mesa.EstadoMesa.Sentados
                             colorMesa = theColors.SentadosEnMesa
-                        Case 2
+                        Case Mesa.EstadoMesa.CuentaPedida
                             colorMesa = theColors.CuentaPedida
-                        Case 3
+                        Case Mesa.EstadoMesa.Finalizada
                             colorMesa = theColors.MesaFinalizada
                     End Select
                 Else
@@ -227,7 +226,7 @@ Public Class PanelContenedor
                 End If
 
                 tipo = Mesa.TipoElemento.Mesa
-                Me.Mesa = New Mesa(CInt(plano.Rows(i)("numero").ToString), CInt(plano.Rows(i)("comensales").ToString), colorMesa, IIf(CInt(plano.Rows(i)("forma").ToString) <= 1, Mesa.FormaElemento.Cuadrada, Mesa.FormaElemento.Redonda), tipo, plano.Rows(i)("GUID").ToString, CInt(plano.Rows(i)("Estado")), Color.FromArgb(CInt(plano.Rows(i)("colorFondo").ToString)), Izquierda, Arriba, Ancho, Alto, _id, CInt(plano.Rows(i)("pnlAncho").ToString), CInt(plano.Rows(i)("pnlAlto").ToString), _readOnly, _statusesEnabled)
+                Me.Mesa = New Mesa(CInt(plano.Rows(i)("numero").ToString), CInt(plano.Rows(i)("comensales").ToString), colorMesa, IIf(CInt(plano.Rows(i)("forma").ToString) <= 1, Mesa.FormaElemento.Cuadrada, Mesa.FormaElemento.Redonda), tipo, plano.Rows(i)("GUID").ToString, CInt(plano.Rows(i)("Estado")), Color.FromArgb(CInt(plano.Rows(i)("colorFondo").ToString)), Izquierda, Arriba, Ancho, Alto, id, CInt(plano.Rows(i)("pnlAncho").ToString), CInt(plano.Rows(i)("pnlAlto").ToString), _readOnly, _statusesEnabled)
                 AddHandler Me.Mesa.MesaBorrada, AddressOf MesaBorrada
                 AddHandler Me.Mesa.EstadoModificado, AddressOf EstadoModificado
                 AddHandler Me.Mesa.DuplicarMesa, AddressOf DuplicarMesa
@@ -302,8 +301,6 @@ Public Class PanelContenedor
 
             End If
 
-
-            sum_comensales = sum_comensales + CInt(plano.Rows(i)("comensales").ToString)
         Next
         ' Raised once after all rows are added, so the host reads Comensales on the complete plan.
         RaiseEvent AforoModificado()
@@ -357,9 +354,9 @@ Public Class PanelContenedor
                 Next
                 maximoNumero = maximoNumero + 1
                 Dim theColors As Colores = New Colores
-                ' The copy starts with no GUID, state 0 and the available colour, and uses the
-                ' current panel size as its reference size.
-                Me.Mesa = New Mesa(maximoNumero, Comensales, theColors.MesaDisponible, Elemento.Forma, Mesa.TipoElemento.Mesa, String.Empty, 0, Me.BackColor, myLeft, myTop, Elemento.Ancho, Elemento.Alto, nuevoID, Me.Width, Me.Height, Elemento.IsReadOnly, Elemento.AreStatusesEnabled)
+                ' The copy starts with no GUID, state Disponible and the available colour, and uses
+                ' the current panel size as its reference size.
+                Me.Mesa = New Mesa(maximoNumero, Comensales, theColors.MesaDisponible, Elemento.Forma, Mesa.TipoElemento.Mesa, String.Empty, Mesa.EstadoMesa.Disponible, Me.BackColor, myLeft, myTop, Elemento.Ancho, Elemento.Alto, nuevoID, Me.Width, Me.Height, Elemento.IsReadOnly, Elemento.AreStatusesEnabled)
                 AddHandler Me.Mesa.MesaBorrada, AddressOf MesaBorrada
                 AddHandler Me.Mesa.EstadoModificado, AddressOf EstadoModificado
                 AddHandler Me.Mesa.DuplicarMesa, AddressOf DuplicarMesa
@@ -413,7 +410,7 @@ Public Class PanelContenedor
                 nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
             End If
         Next
-        Muro = New Mesa(0, 0, Color.DarkGray, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, 0, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(30 * Me.Height / 100), nuevoID, Me.Width, Me.Height, False, True)
+        Muro = New Mesa(0, 0, Color.DarkGray, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, Mesa.EstadoMesa.Disponible, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(30 * Me.Height / 100), nuevoID, Me.Width, Me.Height, False, True)
         AddHandler Muro.MesaBorrada, AddressOf MesaBorrada
         AddHandler Muro.EstadoModificado, AddressOf EstadoModificado
         AddHandler Muro.DuplicarMesa, AddressOf DuplicarMesa
@@ -439,7 +436,7 @@ Public Class PanelContenedor
         Dim theColors As Colores = New Colores
         ' Both sides are 30% of the panel height, so a new table is square: 110x110 on a 365 px
         ' high panel.
-        Me.Mesa = New Mesa(nuevoNumero, PersonasMesa, theColors.MesaDisponible, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Mesa, String.Empty, 0, Me.BackColor, 0, 0, CInt(30 * Me.Height / 100), CInt(30 * Me.Height / 100), nuevoID, Me.Width, Me.Height, False, False)
+        Me.Mesa = New Mesa(nuevoNumero, PersonasMesa, theColors.MesaDisponible, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Mesa, String.Empty, Mesa.EstadoMesa.Disponible, Me.BackColor, 0, 0, CInt(30 * Me.Height / 100), CInt(30 * Me.Height / 100), nuevoID, Me.Width, Me.Height, False, False)
         AddHandler Me.Mesa.MesaBorrada, AddressOf MesaBorrada
         AddHandler Me.Mesa.EstadoModificado, AddressOf EstadoModificado
         AddHandler Me.Mesa.DuplicarMesa, AddressOf DuplicarMesa
@@ -461,7 +458,7 @@ Public Class PanelContenedor
         Next
         ' The stool is given one diner, which the Mesa constructor sets back to 0 for stools. Its
         ' size is 3% of the width both ways.
-        Taburete = New Mesa(nuevoNumero, 1, Color.SaddleBrown, Mesa.FormaElemento.Redonda, Mesa.TipoElemento.Taburete, String.Empty, 0, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(3 * Me.Width / 100), nuevoID, Me.Width, Me.Height, False, False)
+        Taburete = New Mesa(nuevoNumero, 1, Color.SaddleBrown, Mesa.FormaElemento.Redonda, Mesa.TipoElemento.Taburete, String.Empty, Mesa.EstadoMesa.Disponible, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(3 * Me.Width / 100), nuevoID, Me.Width, Me.Height, False, False)
         AddHandler Taburete.MesaBorrada, AddressOf MesaBorrada
         AddHandler Taburete.EstadoModificado, AddressOf EstadoModificado
         AddHandler Taburete.DuplicarMesa, AddressOf DuplicarMesa
