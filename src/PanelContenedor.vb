@@ -574,10 +574,10 @@ Public Class PanelContenedor
                 MesaParaTraspasar = String.Empty
             Case Esperando.MesaDividir
                 ' Selecciona Mesa Dividir
-                Dim Mesa As Mesa = GetMesa(id)
-                If (Mesa IsNot Nothing) Then
+                Dim mesaElegida As Mesa = GetMesa(id)
+                If (mesaElegida IsNot Nothing) Then
                     ' Passes the work to Mesa.Divide and then asks the host to save and reload.
-                    Mesa.Divide()
+                    mesaElegida.Divide()
                     ShowLabel("Guardando. Espere...")
                     RaiseEvent SaveAndReload()
                 End If
@@ -588,9 +588,9 @@ Public Class PanelContenedor
                 MesaParaTraspasar = String.Empty
             Case Esperando.MesaUnir_From
                 ' Selecciona Mesa para unir 1
-                Dim Mesa As Mesa = GetMesa(id)
-                If (Mesa IsNot Nothing) Then
-                    MesaParaUnir = Mesa.GUID
+                Dim mesaElegida As Mesa = GetMesa(id)
+                If (mesaElegida IsNot Nothing) Then
+                    MesaParaUnir = mesaElegida.GUID
                     Unir2()
                 End If
                 MesaParaTraspasar = String.Empty
