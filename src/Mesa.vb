@@ -24,8 +24,8 @@ Public Class Mesa
         CuentaPedida = 2
         Finalizada = 3
         ''' <summary>
-        ''' These numbers are used as raw Integers. The constructor casts its Integer argument
-        ''' without range checks, and CreateMenu compares 0 and 3 directly.
+        ''' The constructor and CreateMenu take the state as an Integer, and the constructor casts
+        ''' it without range checks.
         ''' </summary>
         Reservada = 999
     End Enum
@@ -281,7 +281,6 @@ Public Class Mesa
 
             Case TipoElemento.Muro
                 MinHeight = MinWidth
-                MinWidth = MinWidth
                 lbInfo.Text = String.Empty
                 Me.Width = MinWidth
                 Me.Height = MinHeight
@@ -289,7 +288,6 @@ Public Class Mesa
                 CurrentNumber = 0
             Case TipoElemento.Taburete
                 MinHeight = MinWidth
-                MinWidth = MinWidth
                 lbInfo.Text = String.Empty
                 Me.Width = MinWidth
                 Me.Height = MinHeight
@@ -442,9 +440,9 @@ Public Class Mesa
 
         If Not (_readOnly) Then
 
-            ' lbInfo sits 6 px inside the control (see FormatLabel), the same as BorderSize. Only
-            ' this 6 px ring reaches the control's own mouse events, so the ring resizes and the
-            ' label drags. Top and bottom are tested first, so a corner click resizes vertically.
+            ' lbInfo sits BorderSize (6 px) inside the control (see FormatLabel). Only this ring
+            ' reaches the control's own mouse events, so the ring resizes and the label drags.
+            ' Top and bottom are tested first, so a corner click resizes vertically.
             If e.Y < BorderSize Then
                 StartResizing(Lado.Arriba)
             ElseIf e.Y > Me.Height - BorderSize Then
@@ -492,10 +490,10 @@ Public Class Mesa
                         ' The height is whatever is left between the new top and the original
                         ' bottom edge (InitialTop + InitialHeight). It is applied only if it stays
                         ' within the minimum and the parent.
-                        Dim Height As Integer = InitialHeight - (Me.Top - InitialTop)
-                        If Height >= MinHeight AndAlso Height <= Me.Parent.Height - Me.Top Then
+                        Dim nuevoAlto As Integer = InitialHeight - (Me.Top - InitialTop)
+                        If nuevoAlto >= MinHeight AndAlso nuevoAlto <= Me.Parent.Height - Me.Top Then
                             ' Si en alto nuevo es mayor o igual al mínimo y no sobrepasa hacia abajo el alto del parent, asigno
-                            Me.Height = Height
+                            Me.Height = nuevoAlto
                         End If
 
                     Case Lado.Izquierda
@@ -512,9 +510,9 @@ Public Class Mesa
                             End If
                         End If
 
-                        Dim width As Integer = InitialWidth - (Me.Left - InitialLeft)
-                        If width >= MinWidth AndAlso width <= Me.Parent.Width - Me.Left Then
-                            Me.Width = width
+                        Dim nuevoAncho As Integer = InitialWidth - (Me.Left - InitialLeft)
+                        If nuevoAncho >= MinWidth AndAlso nuevoAncho <= Me.Parent.Width - Me.Left Then
+                            Me.Width = nuevoAncho
                         End If
 
                     Case Lado.Derecha
@@ -573,8 +571,8 @@ Public Class Mesa
         With lbInfo
             ' The label is inset 6 px on each side, leaving the BorderSize ring. Its Region is a
             ' pixel-sized shape, so it must be rebuilt after every size change.
-            .Height = Me.Height - 12
-            .Width = Me.Width - 12
+            .Height = Me.Height - 2 * BorderSize
+            .Width = Me.Width - 2 * BorderSize
             If CurrentShape = FormaElemento.Redonda Then
                 SetLabelRegion(.Width, .Height)
             Else
@@ -648,7 +646,7 @@ Public Class Mesa
         CurrentPeople = People
 
         With lbInfo
-            .Location = New Point(6, 6)
+            .Location = New Point(BorderSize, BorderSize)
             .AutoSize = False
             .BackColor = Color
             ' Picks black text when the average of R, G and B is above 128, otherwise white.
@@ -659,8 +657,8 @@ Public Class Mesa
                 .ForeColor = Drawing.Color.White
             End If
 
-            .Height = Me.Height - 12
-            .Width = Me.Width - 12
+            .Height = Me.Height - 2 * BorderSize
+            .Width = Me.Width - 2 * BorderSize
 
             ' Only the round shape is clipped here. The Forma assignment at the end of the
             ' constructor sets the final region for both shapes.
@@ -783,9 +781,9 @@ Public Class Mesa
             CambiarClientes.Tag = 2 'People
             AddHandler CambiarClientes.Click, AddressOf MenuChoice
 
-            Dim Estado2 As ToolStripMenuItem = CType(cms.Items.Add("Estado"), ToolStripMenuItem)
+            Dim MenuEstado As ToolStripMenuItem = CType(cms.Items.Add("Estado"), ToolStripMenuItem)
 
-            Dim reservada = Estado2.DropDownItems.Add("Reservada")
+            Dim reservada = MenuEstado.DropDownItems.Add("Reservada")
             reservada.BackColor = Color.Red
             reservada.ForeColor = Color.White
 
@@ -824,10 +822,10 @@ Public Class Mesa
 
 
         Dim Eliminar = cms.Items.Add("Eliminar")
-        ' Delete stays enabled only for Disponible (0) and Finalizada (3). Sentados, CuentaPedida
-        ' and Reservada (999) disable it. The menu is built once here, so setting Estado later
-        ' does not change this.
-        If Not Estado = 0 And Not Estado = 3 Then
+        ' Delete stays enabled only for Disponible and Finalizada. Sentados, CuentaPedida and
+        ' Reservada disable it. The menu is built once here, so setting Estado later does not
+        ' change this.
+        If Not Estado = EstadoMesa.Disponible And Not Estado = EstadoMesa.Finalizada Then
             'Como no se puede acceder al estado, para que no borre las mesas ocupadas hice que esto solo pase si la mesa esta disponible o terminada
             Eliminar.Enabled = False
         End If
@@ -1030,10 +1028,8 @@ Public Class Mesa
                 ResetLabel()
             End If
         ElseIf option_selected = "4" Then 'Setting shape to SQUARE
-            With lbInfo
-                SetLabelRegion(0, 0)
-                CurrentShape = FormaElemento.Cuadrada
-            End With
+            SetLabelRegion(0, 0)
+            CurrentShape = FormaElemento.Cuadrada
 
         ElseIf option_selected = "5" Then 'Setting shape to CIRCLE
             With lbInfo
@@ -1045,9 +1041,8 @@ Public Class Mesa
             If MessageBox.Show("¿Seguro que desea eliminar este elemento?", "Eliminar", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 ' The event is raised after removal, so handlers see the element already gone from
                 ' its parent.
-                Dim aux As Integer = ID
                 Me.Parent.Controls.Remove(Me)
-                RaiseEvent MesaBorrada(aux)
+                RaiseEvent MesaBorrada(ID)
             End If
         ElseIf option_selected = "8" Then 'reservada
             If _statusesEnabled = True Then
