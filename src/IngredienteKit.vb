@@ -189,18 +189,18 @@ Public Class IngredienteKit
 
         If Ingredientes IsNot Nothing Then
 
-            Dim index2 As Integer = 0
-            Dim index3 As Integer = -1
+            Dim indiceFila As Integer = 0
+            Dim indiceElegido As Integer = -1
 
             For Each row As DataRow In Ingredientes.Rows
 
                 With row
-                    Dim fc As Integer = 0
+                    Dim formatoCompra As Integer = 0
 
                     ' A null FormatoCompra becomes 0. The other columns are passed without a null
                     ' check.
                     If Not IsDBNull(row("FormatoCompra")) Then
-                        fc = row("FormatoCompra")
+                        formatoCompra = row("FormatoCompra")
                     End If
 
                     cboIngredientes.Items.Add(New IngredienteKit.TipoIngrediente(.Item("id"),
@@ -210,25 +210,25 @@ Public Class IngredienteKit
                                                                           .Item("PrecioPorUnidad"),
                                                                           .Item("PrecioPorLitro"),
                                                                           .Item("PrecioPorKilo"),
-                                                                          fc))
+                                                                          formatoCompra))
 
                     ' Every row is tested, so if several rows match, the last one is selected.
                     ' Within a row, the id match is tried before the idIngredienteFormato match.
                     If Ingrediente > 0 AndAlso CInt(.Item("id")) = Ingrediente Then
-                        index3 = index2
+                        indiceElegido = indiceFila
                     ElseIf IngredienteFormato > 0 AndAlso CInt(.Item("idIngredienteFormato")) = IngredienteFormato Then
-                        index3 = index2
+                        indiceElegido = indiceFila
                     End If
 
                 End With
 
-                index2 += 1
+                indiceFila += 1
             Next
 
-            ' index3 stays -1 when no row matched, and -1 clears the selection. The getters that
-            ' cast SelectedItem without a check then throw until the user picks an ingredient.
-            If index3 < cboIngredientes.Items.Count Then
-                cboIngredientes.SelectedIndex = index3
+            ' indiceElegido stays -1 when no row matched, and -1 clears the selection. The getters
+            ' that cast SelectedItem without a check then throw until the user picks an ingredient.
+            If indiceElegido < cboIngredientes.Items.Count Then
+                cboIngredientes.SelectedIndex = indiceElegido
             End If
 
         End If
@@ -355,7 +355,7 @@ Public Class IngredienteKit
     Public ReadOnly Property Tipo() As Integer
         Get
             ' No selection gives 0.
-            Return cboTipo.SelectedIndex + 1 '// 1 Base, 2 Opcional
+            Return cboTipo.SelectedIndex + 1 ' 1 Base, 2 Opcional
         End Get
     End Property
 
