@@ -80,7 +80,7 @@ Public Class GrupoMenu
         txtNombreGrupo.SelectAll()
     End Sub
 
-    Private Sub btPoner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btPonerArticulo.Click
+    Private Sub btPonerArticulo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btPonerArticulo.Click
         RaiseEvent AddArticulo(_id)
     End Sub
 
