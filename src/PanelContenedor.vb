@@ -337,15 +337,12 @@ Public Class PanelContenedor
         Select Case Elemento.Tipo
             Case Mesa.TipoElemento.Mesa
                 ' Devolvemos el ID
-                Dim nuevoID As Integer = 1
+                Dim nuevoID As Integer = SiguienteID()
                 ' The table number is one above the highest table number. The ID is one above the
                 ' highest ID of all elements, walls and stools included. Example: tables 1, 2 and 7
                 ' and one wall, with IDs 1 to 4, give number 8 and ID 5.
                 Dim maximoNumero As Integer = 0
                 For Each c As Control In Me.Controls
-                    If (TypeOf (c) Is Mesa) Then
-                        nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
-                    End If
                     If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo = Mesa.TipoElemento.Mesa) Then
                         If (CType(c, Mesa).Numero > maximoNumero) Then
                             maximoNumero = CType(c, Mesa).Numero
@@ -364,12 +361,7 @@ Public Class PanelContenedor
                 Me.Controls.Add(Me.Mesa)
                 Me.Mesa.BringToFront()
             Case Mesa.TipoElemento.Muro
-                Dim nuevoID As Integer = 1
-                For Each c As Control In Me.Controls
-                    If (TypeOf (c) Is Mesa) Then
-                        nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
-                    End If
-                Next
+                Dim nuevoID As Integer = SiguienteID()
                 ' Walls carry number and seats 0 and are always editable with statuses enabled,
                 ' whatever the original's flags.
                 Muro = New Mesa(0, 0, Elemento.Color, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, Elemento.Estado, Me.BackColor, myLeft, myTop, Elemento.Ancho, Elemento.Alto, nuevoID, Me.Width, Me.Height, False, True)
@@ -380,11 +372,8 @@ Public Class PanelContenedor
                 Muro.BringToFront()
             Case Mesa.TipoElemento.Taburete
                 Dim nuevoNumero As Integer = 1
-                Dim nuevoID As Integer = 1
+                Dim nuevoID As Integer = SiguienteID()
                 For Each c As Control In Me.Controls
-                    If (TypeOf (c) Is Mesa) Then
-                        nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
-                    End If
                     ' Stool numbers count every non-wall element, tables included, plus one.
                     If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo <> Mesa.TipoElemento.Muro) Then
                         nuevoNumero = nuevoNumero + 1
@@ -404,12 +393,7 @@ Public Class PanelContenedor
     ''' top-left, 3% of the width by 30% of the height: 17x110 on a 573x365 panel.
     ''' </summary>
     Public Sub AddMuro()
-        Dim nuevoID As Integer = 1
-        For Each c As Control In Me.Controls
-            If (TypeOf (c) Is Mesa) Then
-                nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
-            End If
-        Next
+        Dim nuevoID As Integer = SiguienteID()
         Muro = New Mesa(0, 0, Color.DarkGray, Mesa.FormaElemento.Cuadrada, Mesa.TipoElemento.Muro, String.Empty, Mesa.EstadoMesa.Disponible, Me.BackColor, 0, 0, CInt(3 * Me.Width / 100), CInt(30 * Me.Height / 100), nuevoID, Me.Width, Me.Height, False, True)
         AddHandler Muro.MesaBorrada, AddressOf MesaBorrada
         AddHandler Muro.EstadoModificado, AddressOf EstadoModificado
@@ -424,11 +408,8 @@ Public Class PanelContenedor
             _aforo = Comensales + PersonasMesa
         End If
         Dim nuevoNumero As Integer = 1
-        Dim nuevoID As Integer = 1
+        Dim nuevoID As Integer = SiguienteID()
         For Each c As Control In Me.Controls
-            If (TypeOf (c) Is Mesa) Then
-                nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
-            End If
             If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo <> Mesa.TipoElemento.Muro) Then
                 nuevoNumero = nuevoNumero + 1
             End If
@@ -447,11 +428,8 @@ Public Class PanelContenedor
     End Sub
     Public Sub AddTaburete()
         Dim nuevoNumero As Integer = 1
-        Dim nuevoID As Integer = 1
+        Dim nuevoID As Integer = SiguienteID()
         For Each c As Control In Me.Controls
-            If (TypeOf (c) Is Mesa) Then
-                nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
-            End If
             If (TypeOf (c) Is Mesa AndAlso CType(c, Mesa).Tipo <> Mesa.TipoElemento.Muro) Then
                 nuevoNumero = nuevoNumero + 1
             End If
@@ -466,6 +444,20 @@ Public Class PanelContenedor
         Taburete.BringToFront()
         RaiseEvent AforoModificado()
     End Sub
+
+    ''' <summary>
+    ''' One above the highest ID of all elements, walls and stools included, so a new element never
+    ''' repeats an ID, even after a deletion.
+    ''' </summary>
+    Private Function SiguienteID() As Integer
+        Dim nuevoID As Integer = 1
+        For Each c As Control In Me.Controls
+            If (TypeOf (c) Is Mesa) Then
+                nuevoID = Math.Max(nuevoID, CType(c, Mesa).ID + 1)
+            End If
+        Next
+        Return nuevoID
+    End Function
 
     ''' <summary>
     ''' An empty GUID looks up by ID; otherwise only the GUID is compared and id is ignored. Only
